@@ -3,7 +3,7 @@ Imports System, System.Data, System.Data.SqlClient, System.Collections
 Module ServiceLayer
 	Public strSql As String = ""
 	Public MustInherit Class clsGeneral
-        Protected conObjDB As New SqlConnection("SERVER = dbserver.example;DATABASE = EmployeeDb; UID = dbuser; PASSWORD = <password>")
+        Protected conObjDB As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("EmployeeDb").ConnectionString)
 		Protected dtsMyDataSet As New DataSet()
 		Protected daDataAdapter As New SqlDataAdapter()
 		Protected strGetAlias As String
