@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports Xunit
 
 ''' <summary>
@@ -168,7 +167,7 @@ Public Class Frame3Tests
         Assert.Equal("", b.Field("txtDoj"))
         Assert.Contains("id=""calDoj""", b.Html)
         b.FollowLink("calDoj", "15")
-        Dim chosen = Date.Parse(b.Field("txtDoj"), CultureInfo.InvariantCulture)
+        Dim chosen = Date.Parse(b.Field("txtDoj"))
         Assert.Equal(15, chosen.Day)
         Assert.Equal(Date.Today.Month, chosen.Month)
         Assert.DoesNotContain("id=""calDoj""", b.Html)
