@@ -65,7 +65,7 @@ Public Class Browser
     Public Sub Click(ByVal name As String, Optional ByVal value As String = Nothing)
         Dim button = Inputs().First(Function(a) a.ContainsKey("name") AndAlso a("name") = name AndAlso (value Is Nothing OrElse a("value") = value))
         Assert.False(button.ContainsKey("disabled"), name & " is disabled")
-        Post(New NameValueCollection From {{name, button("value")}, {"__EVENTTARGET", ""}, {"__EVENTARGUMENT", ""}})
+        Post(New NameValueCollection From {{name, button("value")}})
     End Sub
 
     ''' <summary>The first __doPostBack link of the control whose text is that text, or Nothing.</summary>
