@@ -32,8 +32,11 @@ Module ServiceLayer
 		Public Overloads Overrides Function DBAdapTer(ByVal strSql As String) As DataSet
 			Dim comCommand As New SqlCommand(strSql, conObjDB)
 			conObjDB.Open()
-			comCommand.ExecuteNonQuery()
-			conObjDB.Close()
+			Try
+				comCommand.ExecuteNonQuery()
+			Finally
+				conObjDB.Close()
+			End Try
 		End Function
 	End Class
 

@@ -232,9 +232,9 @@ Public Class frame3
 
     Private Sub FunGenEmpID()
         Dim intmaxCnt As Integer
-        dtsRetVal = objclsServiceLayerExt.DBcon("select 9999 FROM EMPTAB", "6")
+        dtsRetVal = objclsServiceLayerExt.DBcon("SELECT MAX(CAST(SUBSTRING(empid, 10, 10) AS INT)) FROM EMPTAB", "6")
         intmaxCnt = 0
-        intmaxCnt = dtsRetVal.Tables("6").Rows.Count
+        intmaxCnt = Val(dtsRetVal.Tables("6").Rows(0)(0).ToString)
         txtEmpID.Text = "EMP-ID-00" & intmaxCnt + 1
 
     End Sub

@@ -2,12 +2,27 @@ Imports System.Web, System.Web.UI.HtmlControls, System.Web.UI.WebControls
 
 Module modGeneral
     ''' <summary>
-    ''' Module members are shared by every request and session in the application, so a value set by
-    ''' one user is seen by all.
+    ''' Kept in the user's session, as is btnCommand, so a value set by one user is seen by that user
+    ''' alone; the other module members are shared by every request and session in the application.
     ''' </summary>
-    Public dtsRetVal As New Data.DataSet
+    Public Property dtsRetVal As Data.DataSet
+        Get
+            If HttpContext.Current.Session("dtsRetVal") Is Nothing Then HttpContext.Current.Session("dtsRetVal") = New Data.DataSet
+            Return HttpContext.Current.Session("dtsRetVal")
+        End Get
+        Set(ByVal value As Data.DataSet)
+            HttpContext.Current.Session("dtsRetVal") = value
+        End Set
+    End Property
     Public empid, name, dept, doj, sal As String
-    Public btnCommand As String
+    Public Property btnCommand As String
+        Get
+            Return HttpContext.Current.Session("btnCommand")
+        End Get
+        Set(ByVal value As String)
+            HttpContext.Current.Session("btnCommand") = value
+        End Set
+    End Property
     Public blnAddupdateFlag As Boolean = False
     Public blnPageFlag As Boolean = False
     Public blnPageFlag2 As Boolean = False

@@ -5,16 +5,29 @@ Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
-''' Drives frame3.aspx on the started site as a browser does: it posts back the enabled fields of
+''' Drives frame3.aspx on the started site as a browser does: it keeps its cookies, posts back the enabled fields of
 ''' the page it holds, the clicked button's name and value, and the __doPostBack target of a link.
 ''' </summary>
 Public Class Browser
     Public Shared ReadOnly Url As String = "http://127.0.0.1:8080/frame3.aspx"
     Public Html As String
     Private ReadOnly typed As New Dictionary(Of String, String)
+    Private ReadOnly client As New CookieClient()
+
+    ''' <summary>Keeps the site's cookies, so that each Browser is one user's session.</summary>
+    Private Class CookieClient
+        Inherits WebClient
+        Private ReadOnly cookies As New CookieContainer()
+
+        Protected Overrides Function GetWebRequest(ByVal address As Uri) As WebRequest
+            Dim request = CType(MyBase.GetWebRequest(address), HttpWebRequest)
+            request.CookieContainer = cookies
+            Return request
+        End Function
+    End Class
 
     Public Sub New()
-        Html = New WebClient().DownloadString(Url)
+        Html = client.DownloadString(Url)
     End Sub
 
     Private Function Inputs() As List(Of Dictionary(Of String, String))
@@ -58,7 +71,7 @@ Public Class Browser
             form(key) = extra(key)
         Next
         typed.Clear()
-        Html = Encoding.UTF8.GetString(New WebClient().UploadValues(Url, form))
+        Html = Encoding.UTF8.GetString(client.UploadValues(Url, form))
     End Sub
 
     ''' <summary>Clicks the enabled submit button of that name (and value, for the box's buttons).</summary>

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The jobs of frame3.aspx (shared/JOBS.md), driven over HTTP against the site that run.sh started.
-''' The application keeps its state in modules shared by every request, so these run one by one.
+''' They share one database, so they run one by one.
 ''' </summary>
 Public Class Frame3Tests
     Private Shared ReadOnly Fields As String() = {"txtEmpID", "txtName", "txtSalary", "txtDesignation", "txtDeptID", "txtDoj", "txtDob"}
@@ -56,13 +56,16 @@ Public Class Frame3Tests
 
     <Fact>
     Sub AddAsksThenYesClearsFieldsAndNumbersTheNewEmployee()
-        Dim rows = ShowDb().Count
+        Dim deleted = SaveEmployee("Gone", "1")
+        Dim last = SaveEmployee("Kept", "1").Field("txtEmpID")
+        deleted.Click("cmdDelete")
         Dim b As New Browser()
         b.Click("cmdAdd")
         Assert.Contains("Do U Want To Add A New record... .. ???", b.Html)
         Assert.All(Commands.Concat(Fields), Sub(c) Assert.False(b.IsEnabled(c)))
+        Dim otherUser As New Browser() ' opens the page while this user's box is up
         b.Click("yesno", "Yes")
-        Assert.Equal("EMP-ID-00" & (rows + 1), b.Field("txtEmpID"))
+        Assert.Equal("EMP-ID-00" & (Val(last.Substring(9)) + 1), b.Field("txtEmpID"))
         Assert.All(Fields.Skip(1), Sub(f) Assert.True(b.IsEnabled(f) AndAlso b.Field(f) = "", f))
         Assert.All(Commands, Sub(c) Assert.False(b.IsEnabled(c), c))
         Assert.All({"cmdSave", "cmdDeptID", "cmdDoj", "cmdDob"}, Sub(c) Assert.True(b.IsEnabled(c), c))
