@@ -261,7 +261,7 @@ Public Class frame3
     Private Sub dgDatagrid3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDatagrid3.SelectedIndexChanged
         dgDatagrid3.SelectedIndex = dgDatagrid3.SelectedIndex
 
-        txtDeptID.Text = CStr(dgDatagrid3.SelectedItem.Cells(1).Text)
+        txtDeptID.Text = dgDatagrid3.SelectedItem.Cells(1).Text
         pnlPanel2.Visible = False
         dgDatagrid3.Visible = False
     End Sub
