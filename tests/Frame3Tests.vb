@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' The jobs of frame3.aspx (shared/JOBS.md), driven over HTTP against the site that run.sh started.
+''' What a user does on frame3.aspx, driven over HTTP against the site that run.sh started.
 ''' They share one database, so they run one by one.
 ''' </summary>
 Public Class Frame3Tests
